@@ -295,7 +295,7 @@ Public Class MainForm
     ''' </summary>
     Public Sub Install()
         _InstallStarted = True
-        Uninst.Close()
+        RangerUninstall.Close()
         MainInfoTB.Text = "Unpacking Files for Installation"
         MainInfo.Update()
         StatusLabel.Text = "Unpacking Files"
@@ -763,6 +763,10 @@ Public Class MainForm
             IO.File.WriteAllText(ATiffpath & "alttiff.inf", My.Resources.alttiff)
             IO.File.WriteAllBytes(ATiffpath & "alttiff.ocx", My.Resources.alttiff1)
             IO.File.WriteAllBytes(ATiffpath & "alttifflicense.dat", My.Resources.alttifflicense)
+            If Not Directory.Exists(filecreatePath) Then
+                Directory.CreateDirectory(filecreatePath)
+            End If
+            IO.File.WriteAllText(filecreatePath & "InstallTiffViewer.html", My.Resources.InstallTiffViewer)
             ' Shell returns without waiting for regsvr32, and /s suppresses its dialogs.
             Shell("regsvr32.exe /s" & """" & ATiffpath & "alttiff.ocx" & """", AppWinStyle.NormalFocus)
             If IO.File.Exists("C:\Quarevo\ImageCopy.exe") Then

@@ -1,0 +1,6 @@
+''' <summary>
+''' About, Installation Information: shows the installation information picture.
+''' </summary>
+Public Class InstallInfo
+
+End Class

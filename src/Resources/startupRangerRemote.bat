@@ -1,0 +1,1 @@
+rem Stand-in: the real startupRangerRemote.bat starts Ranger Remote.
