@@ -23,7 +23,7 @@ Public Class InstallTests
                 For Each stepLine As String In StepLines
                     Assert.Contains(" - " & stepLine & Environment.NewLine, log)
                 Next
-                Dim licensePath As String = If(MainForm._Is64BitOperatingSystem(), "C:\Program Files (x86)", "C:\Program Files") & "\Silver Bullet Technology\Ranger\Scanner Plug-ins\SS_Edge\License.dat"
+                Dim licensePath As String = RangerFolder() & "\Ranger\Scanner Plug-ins\SS_Edge\License.dat"
                 Assert.Equal(File.ReadAllBytes("C:\Quarevo\License.dat"), File.ReadAllBytes(licensePath))
                 Assert.Equal(2, My.Computer.Registry.GetValue("HKEY_CURRENT_USER\" & internetSettings & "\ZoneMap\Domains\capture-portal.example", "*", Nothing))
                 Assert.Equal("10.206.*.*", My.Computer.Registry.GetValue("HKEY_CURRENT_USER\" & internetSettings & "\ZoneMap\Ranges\Range99", ":Range", Nothing))
@@ -127,7 +127,7 @@ Public Class InstallTests
             Sub()
                 MainForm._AddToLog("CHECK")
 
-                Dim lines As String() = File.ReadAllLines("C:\ProgramData\Quarevo\Quarevo_" & DateTime.Now.ToString("yyyyMMdd") & "_InstallLog.txt")
+                Dim lines As String() = InstallLog().Split({Environment.NewLine}, StringSplitOptions.RemoveEmptyEntries)
                 Assert.Contains("Log For ", lines(1))
                 Assert.Equal(6, lines.Length)
                 Assert.DoesNotContain(lines, Function(line) line.Contains("CHECK"))
