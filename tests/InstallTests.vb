@@ -32,7 +32,7 @@ Public Class InstallTests
                 Dim viewerPage As String = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\Quarevo\Alternatiff\InstallTiffViewer.html"
                 Assert.Equal(Global.FennoRix.My.Resources.InstallTiffViewer, File.ReadAllText(viewerPage))
 
-                Assert.Contains("Exception Log: " & vbNewLine & vbNewLine & MainForm._ExceptionMessage, ErrorLog())
+                Assert.Contains("Exception Log: " & vbNewLine & vbNewLine & MainForm._ExceptionMessage, ReadLog("ErrorLog"))
                 Dim errors As ErrorMessage = OpenForm(Of ErrorMessage)()
                 Assert.True(errors.Visible)
                 ' CleanUp's last failure goes to the logs only; every earlier one reached the window.

@@ -12,13 +12,12 @@ Friend Module TestHost
     Private FolderCount As Integer
 
     ''' <summary>Makes a new empty folder the working folder, where the C:\ paths land.</summary>
-    Friend Function NewWorkFolder() As String
+    Friend Sub NewWorkFolder()
         FolderCount += 1
         Dim folder As String = Path.Combine(Root, "case" & FolderCount)
         Directory.CreateDirectory(folder)
         Environment.CurrentDirectory = folder
-        Return folder
-    End Function
+    End Sub
 
     Friend Sub RunOnUiThread(ByVal body As Action)
         Dim failure As Exception = Nothing
@@ -60,13 +59,14 @@ Friend Module TestHost
         Return Application.OpenForms.OfType(Of T)().Single()
     End Function
 
-    Friend Function InstallLog() As String
-        Dim logPath As String = "C:\ProgramData\Quarevo\Quarevo_" & DateTime.Now.ToString("yyyyMMdd") & "_InstallLog.txt"
+    ''' <summary>Today's log of the given kind (InstallLog or ErrorLog), or "" when none was written.</summary>
+    Friend Function ReadLog(ByVal kind As String) As String
+        Dim logPath As String = "C:\ProgramData\Quarevo\Quarevo_" & DateTime.Now.ToString("yyyyMMdd") & "_" & kind & ".txt"
         Return If(File.Exists(logPath), File.ReadAllText(logPath), "")
     End Function
 
-    Friend Function ErrorLog() As String
-        Return File.ReadAllText("C:\ProgramData\Quarevo\Quarevo_" & DateTime.Now.ToString("yyyyMMdd") & "_ErrorLog.txt")
+    Friend Function InstallLog() As String
+        Return ReadLog("InstallLog")
     End Function
 
     Friend Function RangerFolder() As String
