@@ -471,6 +471,7 @@ Public Class MainForm
                     Dim proc As New Process
                     proc.StartInfo = killStartInfo
                     proc.Start()
+                    proc.WaitForExit()
                 Catch ex As Exception
                     _ExceptionMessage = _ExceptionMessage & ("Ranger Remote Shutdown did NOT Complete!" + vbNewLine + ex.ToString()) & vbNewLine & vbNewLine
                     ErrorMessage.UpdateErrors()
@@ -574,6 +575,7 @@ Public Class MainForm
                     Dim proc As New Process
                     proc.StartInfo = killStartInfo
                     proc.Start()
+                    proc.WaitForExit()
                 Catch ex As Exception
                     _ExceptionMessage = _ExceptionMessage & ("Ranger Remote Shutdown did NOT Complete!" + vbNewLine + ex.ToString()) & vbNewLine & vbNewLine
                     ErrorMessage.UpdateErrors()
@@ -768,7 +770,7 @@ Public Class MainForm
             End If
             IO.File.WriteAllText(filecreatePath & "InstallTiffViewer.html", My.Resources.InstallTiffViewer)
             ' Shell returns without waiting for regsvr32, and /s suppresses its dialogs.
-            Shell("regsvr32.exe /s" & """" & ATiffpath & "alttiff.ocx" & """", AppWinStyle.NormalFocus)
+            Shell("regsvr32.exe /s " & """" & ATiffpath & "alttiff.ocx" & """", AppWinStyle.NormalFocus)
             If IO.File.Exists("C:\Quarevo\ImageCopy.exe") Then
                 Dim ImageCopyp As New Process
                 ImageCopyp.StartInfo.FileName = ("C:\Quarevo\ImageCopy.exe")
@@ -824,7 +826,7 @@ Public Class MainForm
             IO.File.WriteAllText(winSystemPath & "EZTwainX.inf", My.Resources.EZTwainX)
             IO.File.WriteAllBytes(winSystemPath & "EZTwainX.ocx", My.Resources.EZTwainX1)
             _AddToLog("Copied over files for Deposit Review/CheckDepositEnabler")
-            Shell("regsvr32.exe /s" & """" & winSystemPath & "EZTwainX.ocx" & """", AppWinStyle.NormalFocus)
+            Shell("regsvr32.exe /s " & """" & winSystemPath & "EZTwainX.ocx" & """", AppWinStyle.NormalFocus)
             _AddToLog("Registered the ActiveX control ocx file for Deposit Review/CheckDepositEnabler")
         Catch ex As Exception
             _ExceptionMessage = _ExceptionMessage & ("Alternatiff was NOT Installed!" + vbNewLine + ex.ToString()) & vbNewLine & vbNewLine
@@ -961,14 +963,14 @@ Public Class MainForm
             My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\Microsoft\Windows\CurrentVersion\Internet Settings\Zones\2", "1001", "00000000", Microsoft.Win32.RegistryValueKind.DWord)
             My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\Microsoft\Windows\CurrentVersion\Internet Settings\Zones\2", "1004", "00000001", Microsoft.Win32.RegistryValueKind.DWord)
             My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\Microsoft\Windows\CurrentVersion\Internet Settings\Zones\2", "1200", "00000000", Microsoft.Win32.RegistryValueKind.DWord)
-            My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\Microsoft\Windows\CurrentVersion\Internet Settings\Zones\2", "1201", "00000000", Microsoft.Win32.RegistryValueKind.DWord)
+            My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\Microsoft\Windows\CurrentVersion\Internet Settings\Zones\2", "1201", "00000001", Microsoft.Win32.RegistryValueKind.DWord)
             My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\Microsoft\Windows\CurrentVersion\Internet Settings\Zones\2", "1208", "00000000", Microsoft.Win32.RegistryValueKind.DWord)
             My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\Microsoft\Windows\CurrentVersion\Internet Settings\Zones\2", "1209", "00000001", Microsoft.Win32.RegistryValueKind.DWord)
             My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\Microsoft\Windows\CurrentVersion\Internet Settings\Zones\2", "1405", "00000000", Microsoft.Win32.RegistryValueKind.DWord)
             My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\Microsoft\Windows\CurrentVersion\Internet Settings\Zones\2", "1809", "00000003", Microsoft.Win32.RegistryValueKind.DWord)
             My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\Microsoft\Windows\CurrentVersion\Internet Settings\Zones\2", "2000", "00000000", Microsoft.Win32.RegistryValueKind.DWord)
             My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\Microsoft\Windows\CurrentVersion\Internet Settings\Zones\2", "2201", "00000000", Microsoft.Win32.RegistryValueKind.DWord)
-            My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\Microsoft\Windows\CurrentVersion\Internet Settings\", "DisableChachingOfSSLPages", "00000000", Microsoft.Win32.RegistryValueKind.DWord)
+            My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\Microsoft\Windows\CurrentVersion\Internet Settings\", "DisableCachingOfSSLPages", "00000000", Microsoft.Win32.RegistryValueKind.DWord)
             My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\Microsoft\Windows\CurrentVersion\Internet Settings\", "SyncMode5", "00000002", Microsoft.Win32.RegistryValueKind.DWord)
             _AddToLog("ActiveX Settings Complete")
         Catch ex As Exception
@@ -983,7 +985,7 @@ Public Class MainForm
     ''' </summary>
     Public Sub SystemConfig()
         Try
-            My.Computer.Registry.SetValue("HKEY_LOCAL_MACHINE\SOFTWARE\Microsoft\Windows\CurrentControlSet\Services\USB\", "DisableSelectiveSuspend", "00000001", Microsoft.Win32.RegistryValueKind.DWord)
+            My.Computer.Registry.SetValue("HKEY_LOCAL_MACHINE\SYSTEM\CurrentControlSet\Services\USB\", "DisableSelectiveSuspend", "00000001", Microsoft.Win32.RegistryValueKind.DWord)
             My.Computer.Registry.SetValue("HKEY_LOCAL_MACHINE\SOFTWARE\Microsoft\Ole", "LegacyAuthenticationLevel", "00000002", Microsoft.Win32.RegistryValueKind.DWord)
             My.Computer.Registry.SetValue("HKEY_LOCAL_MACHINE\SOFTWARE\Microsoft\Ole", "LegacyImpersonationLevel", "00000002", Microsoft.Win32.RegistryValueKind.DWord)
             _AddToLog("System Config Changes Complete")

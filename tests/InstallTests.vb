@@ -28,9 +28,14 @@ Public Class InstallTests
                 Assert.Equal(2, My.Computer.Registry.GetValue("HKEY_CURRENT_USER\" & internetSettings & "\ZoneMap\Domains\capture-portal.example", "*", Nothing))
                 Assert.Equal("10.206.*.*", My.Computer.Registry.GetValue("HKEY_CURRENT_USER\" & internetSettings & "\ZoneMap\Ranges\Range99", ":Range", Nothing))
                 Assert.Equal(3, My.Computer.Registry.GetValue("HKEY_CURRENT_USER\" & internetSettings & "\Zones\2", "2702", Nothing))
+                Assert.Equal(1, My.Computer.Registry.GetValue("HKEY_CURRENT_USER\" & internetSettings & "\Zones\2", "1201", Nothing))
+                Assert.Equal(1, My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\SYSTEM\CurrentControlSet\Services\USB", "DisableSelectiveSuspend", Nothing))
                 Assert.Equal(2, My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\SOFTWARE\Microsoft\Ole", "LegacyImpersonationLevel", Nothing))
                 Dim viewerPage As String = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\Quarevo\Alternatiff\InstallTiffViewer.html"
                 Assert.Equal(Global.FennoRix.My.Resources.InstallTiffViewer, File.ReadAllText(viewerPage))
+                Dim standIns As String = File.ReadAllText("stand-ins.log")
+                Assert.Matches("regsvr32\.exe /s C:\\Program Files[^\n]*\\Zaltevel\\Alternatiff\\alttiff\.ocx\n", standIns)
+                Assert.Contains("regsvr32.exe /s C:\Windows\Downloaded Program Files\EZTwainX.ocx" & vbLf, standIns)
 
                 Assert.Contains("Exception Log: " & vbNewLine & vbNewLine & MainForm._ExceptionMessage, ReadLog("ErrorLog"))
                 Dim errors As ErrorMessage = OpenForm(Of ErrorMessage)()
