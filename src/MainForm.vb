@@ -7,7 +7,7 @@ Imports System.Reflection
 ''' exceptions, appends to _ExceptionMessage and logs, so one failed step never stops the next.
 ''' </summary>
 Public Class MainForm
-    Public Shared Version As String = [Assembly].GetEntryAssembly().GetName().Name
+    Public Shared AppName As String = [Assembly].GetEntryAssembly().GetName().Name
     ''' <summary>
     ''' Selects the scanner-specific files in UnPack and RangerFiles, matched by exact,
     ''' case-sensitive string. "AdminNoScanner" skips the driver, service, certificate and
@@ -46,9 +46,9 @@ Public Class MainForm
     ''' every step below.
     ''' </summary>
     Public Shared Function _Is64BitOperatingSystem() As Boolean
-        Dim windir As String
-        windir = Environment.GetFolderPath(Environment.SpecialFolder.SystemX86).ToUpper
-        If windir.Contains("SYSTEM32") Then
+        Dim systemX86Folder As String
+        systemX86Folder = Environment.GetFolderPath(Environment.SpecialFolder.SystemX86).ToUpper
+        If systemX86Folder.Contains("SYSTEM32") Then
             Return False
         Else
             Return True
@@ -145,7 +145,7 @@ Public Class MainForm
             .Maximum = 100
             .Value = 0
         End With
-        RangerLabel.Text = Version
+        RangerLabel.Text = AppName
         MainInfoTB.Text = ""
         InstallButton.Visible = False
         MainInfo.MaximumSize = New System.Drawing.Size(400, 0)
@@ -729,8 +729,8 @@ Public Class MainForm
         Dim ATiffpath As String = Nothing
         ' Holds the current user's roaming application data folder; the page opened below is read
         ' from there.
-        Dim progW6432 As String = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData)
-        Dim filecreatePath As String = progW6432 & "\Quarevo\Alternatiff\"
+        Dim appDataFolder As String = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData)
+        Dim filecreatePath As String = appDataFolder & "\Quarevo\Alternatiff\"
         Try
             IO.File.WriteAllBytes("C:\Quarevo\Alternatiff.msi", My.Resources.Alternatiff)
             IO.File.WriteAllBytes("C:\Quarevo\Alternatiff_Setup_NSI.msi", My.Resources.Alternatiff_Setup_NSI)
@@ -790,12 +790,12 @@ Public Class MainForm
             If _Is64BitOperatingSystem() = True Then
                 ' WaitForExit holds the installer until the user closes this Internet Explorer
                 ' window, which the message above asks for.
-                Dim ImagePath As Process = System.Diagnostics.Process.Start("C:\Program Files (x86)\Internet Explorer\iexplore.exe", progW6432 & "\Quarevo\Alternatiff\InstallTiffViewer.html")
-                ImagePath.WaitForExit()
+                Dim IExploreP As Process = System.Diagnostics.Process.Start("C:\Program Files (x86)\Internet Explorer\iexplore.exe", appDataFolder & "\Quarevo\Alternatiff\InstallTiffViewer.html")
+                IExploreP.WaitForExit()
             End If
             If _Is64BitOperatingSystem() = False Then
-                Dim ImagePath As Process = System.Diagnostics.Process.Start("C:\Program Files\Internet Explorer\iexplore.exe", progW6432 & "\Quarevo\Alternatiff\InstallTiffViewer.html")
-                ImagePath.WaitForExit()
+                Dim IExploreP As Process = System.Diagnostics.Process.Start("C:\Program Files\Internet Explorer\iexplore.exe", appDataFolder & "\Quarevo\Alternatiff\InstallTiffViewer.html")
+                IExploreP.WaitForExit()
             End If
             _AddToLog("Alternatiff Installation Complete")
         Catch ex As Exception
@@ -905,17 +905,17 @@ Public Class MainForm
     End Sub
     Public Sub SupportPortal()
         Try
-            Dim SPorPortal As New Process
-            SPorPortal.StartInfo.FileName = "C:\Quarevo\Quarevo_SupportPortal.exe"
-            SPorPortal.StartInfo.Arguments = ("/S")
-            SPorPortal.StartInfo.Verb = "runas"
-            SPorPortal.StartInfo.UseShellExecute = False
-            SPorPortal.StartInfo.RedirectStandardInput = False
-            SPorPortal.StartInfo.RedirectStandardOutput = False
-            SPorPortal.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
-            SPorPortal.StartInfo.CreateNoWindow = True
-            SPorPortal.Start()
-            SPorPortal.WaitForExit()
+            Dim SupportPortalP As New Process
+            SupportPortalP.StartInfo.FileName = "C:\Quarevo\Quarevo_SupportPortal.exe"
+            SupportPortalP.StartInfo.Arguments = ("/S")
+            SupportPortalP.StartInfo.Verb = "runas"
+            SupportPortalP.StartInfo.UseShellExecute = False
+            SupportPortalP.StartInfo.RedirectStandardInput = False
+            SupportPortalP.StartInfo.RedirectStandardOutput = False
+            SupportPortalP.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
+            SupportPortalP.StartInfo.CreateNoWindow = True
+            SupportPortalP.Start()
+            SupportPortalP.WaitForExit()
         Catch ex As Exception
             _ExceptionMessage = _ExceptionMessage & ("Quarevo Support Link did NOT Create!" + vbNewLine + ex.ToString()) & vbNewLine & vbNewLine
             ErrorMessage.UpdateErrors()
