@@ -134,7 +134,6 @@ Public Class MainForm
     End Sub
 
     Private Sub MainForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim OSInfo As String = Environment.OSVersion.ToString()
         Dim OSVersion As System.Version = Environment.OSVersion.Version
         ' The bar runs from 0 to 100, and Install moves it to fixed milestones: 10, 15, 40, 50,
         ' 85, 95, then 100.
@@ -186,8 +185,7 @@ Public Class MainForm
     Public Shared Sub _AddToLog(ByVal AddText As String)
         Try
             '*******   Create the Log File if it Doesn't Exist    *******
-            Dim logdate As DateTime = DateTime.Now
-            Dim log_date As String = logdate.ToString("yyyyMMdd")
+            Dim log_date As String = DateTime.Now.ToString("yyyyMMdd")
             ' The name carries the local date in yyyyMMdd form, so a run that crosses midnight
             ' continues in a new file.
             Dim FilePath As String = "C:\ProgramData\Quarevo\Quarevo_" & log_date & "_InstallLog.txt"
@@ -208,7 +206,7 @@ Public Class MainForm
                 writer.WriteLine(DateTime.Now & " - " & "Log For " & My.Application.Info.AssemblyName)
                 writer.WriteLine("***************************************************************************")
                 writer.WriteLine(DateTime.Now & " - " & _OSSupport)
-                writer.WriteLine(DateTime.Now & " - " & "Running as User: " & Environment.UserName.ToString())
+                writer.WriteLine(DateTime.Now & " - " & "Running as User: " & Environment.UserName)
                 ' This is the only record in the log of whether the run was elevated; most later
                 ' steps need admin rights.
                 If My.User.IsInRole(ApplicationServices.BuiltInRole.Administrator) Then
@@ -242,8 +240,7 @@ Public Class MainForm
     Public Shared Sub _AddToErrorLog(ByVal AddText As String)
         Try
             '*******   Create the Log File if it Doesn't Exist    *******
-            Dim logdate As DateTime = DateTime.Now
-            Dim log_date As String = logdate.ToString("yyyyMMdd")
+            Dim log_date As String = DateTime.Now.ToString("yyyyMMdd")
             Dim FilePath As String = "C:\ProgramData\Quarevo\Quarevo_" & log_date & "_ErrorLog.txt"
             If Not Directory.Exists("C:\ProgramData\Quarevo") Then
                 Directory.CreateDirectory("C:\ProgramData\Quarevo")
@@ -444,7 +441,7 @@ Public Class MainForm
                 ProcessStart.CreateNoWindow = False
                 ProcessStart.WindowStyle = ProcessWindowStyle.Hidden
                 ProcessStart.UseShellExecute = False
-                Dim startedProcess As Process = Process.Start(ProcessStart)
+                Process.Start(ProcessStart)
             End If
         Catch ex As Exception
             _ExceptionMessage = _ExceptionMessage & ("Ranger Remote Installation did NOT Complete!" + vbNewLine + ex.ToString()) & vbNewLine & vbNewLine
@@ -482,9 +479,7 @@ Public Class MainForm
                     ' the runas verb applies and can bring up an elevation prompt.
                     Try
                         Dim procAddremove As New Process
-                        Dim proc As New ProcessStartInfo
-                        proc.FileName = "C:\Program Files (x86)\Silver Bullet Technology\Ranger\Ranger Remote\Certificates\remove_ms_certs.cmd"
-                        procAddremove.StartInfo = proc
+                        procAddremove.StartInfo.FileName = "C:\Program Files (x86)\Silver Bullet Technology\Ranger\Ranger Remote\Certificates\remove_ms_certs.cmd"
                         procAddremove.StartInfo.Verb = "runas"
                         procAddremove.Start()
                         procAddremove.WaitForExit()
@@ -523,9 +518,7 @@ Public Class MainForm
                     End Try
                     Try
                         Dim procAddcerts As New Process
-                        Dim proc As New ProcessStartInfo
-                        proc.FileName = "C:\Program Files (x86)\Silver Bullet Technology\Ranger\Ranger Remote\Certificates\add_ms_certs.cmd"
-                        procAddcerts.StartInfo = proc
+                        procAddcerts.StartInfo.FileName = "C:\Program Files (x86)\Silver Bullet Technology\Ranger\Ranger Remote\Certificates\add_ms_certs.cmd"
                         procAddcerts.StartInfo.Verb = "runas"
                         procAddcerts.Start()
                         procAddcerts.WaitForExit()
@@ -536,9 +529,7 @@ Public Class MainForm
                     End Try
                     Try
                         Dim procAddcerts As New Process
-                        Dim proc As New ProcessStartInfo
-                        proc.FileName = "C:\Program Files (x86)\Silver Bullet Technology\Ranger\Ranger Remote\Certificates\firefox_add-certs\add-certs.cmd"
-                        procAddcerts.StartInfo = proc
+                        procAddcerts.StartInfo.FileName = "C:\Program Files (x86)\Silver Bullet Technology\Ranger\Ranger Remote\Certificates\firefox_add-certs\add-certs.cmd"
                         procAddcerts.StartInfo.Verb = "runas"
                         procAddcerts.Start()
                         procAddcerts.WaitForExit()
@@ -552,9 +543,7 @@ Public Class MainForm
                         ' step waits for it to return.
                         IO.File.Copy("C:\Quarevo\startupRangerRemote.bat", "C:\Program Files (x86)\Silver Bullet Technology\Ranger\Ranger Remote\startupRangerRemote.bat", True)
                         Dim procstartup As New Process
-                        Dim proc As New ProcessStartInfo
-                        proc.FileName = "C:\Program Files (x86)\Silver Bullet Technology\Ranger\Ranger Remote\startupRangerRemote.bat"
-                        procstartup.StartInfo = proc
+                        procstartup.StartInfo.FileName = "C:\Program Files (x86)\Silver Bullet Technology\Ranger\Ranger Remote\startupRangerRemote.bat"
                         procstartup.StartInfo.Verb = "runas"
                         procstartup.Start()
                         procstartup.WaitForExit()
@@ -584,9 +573,7 @@ Public Class MainForm
                 Try
                     Try
                         Dim procAddremove As New Process
-                        Dim proc As New ProcessStartInfo
-                        proc.FileName = "C:\Program Files\Silver Bullet Technology\Ranger\Ranger Remote\Certificates\remove_ms_certs.cmd"
-                        procAddremove.StartInfo = proc
+                        procAddremove.StartInfo.FileName = "C:\Program Files\Silver Bullet Technology\Ranger\Ranger Remote\Certificates\remove_ms_certs.cmd"
                         procAddremove.StartInfo.Verb = "runas"
                         procAddremove.Start()
                         procAddremove.WaitForExit()
@@ -619,9 +606,7 @@ Public Class MainForm
                     End Try
                     Try
                         Dim procAddcerts As New Process
-                        Dim proc As New ProcessStartInfo
-                        proc.FileName = "C:\Program Files\Silver Bullet Technology\Ranger\Ranger Remote\Certificates\add_ms_certs.cmd"
-                        procAddcerts.StartInfo = proc
+                        procAddcerts.StartInfo.FileName = "C:\Program Files\Silver Bullet Technology\Ranger\Ranger Remote\Certificates\add_ms_certs.cmd"
                         procAddcerts.StartInfo.Verb = "runas"
                         procAddcerts.Start()
                         procAddcerts.WaitForExit()
@@ -632,9 +617,7 @@ Public Class MainForm
                     End Try
                     Try
                         Dim procAddcerts As New Process
-                        Dim proc As New ProcessStartInfo
-                        proc.FileName = "C:\Program Files\Silver Bullet Technology\Ranger\Ranger Remote\Certificates\firefox_add-certs\add-certs.cmd"
-                        procAddcerts.StartInfo = proc
+                        procAddcerts.StartInfo.FileName = "C:\Program Files\Silver Bullet Technology\Ranger\Ranger Remote\Certificates\firefox_add-certs\add-certs.cmd"
                         procAddcerts.StartInfo.Verb = "runas"
                         procAddcerts.Start()
                         procAddcerts.WaitForExit()
@@ -646,9 +629,7 @@ Public Class MainForm
                     Try
                         IO.File.Copy("C:\Quarevo\startupRangerRemote.bat", "C:\Program Files\Silver Bullet Technology\Ranger\Ranger Remote\startupRangerRemote.bat", True)
                         Dim procstartup As New Process
-                        Dim proc As New ProcessStartInfo
-                        proc.FileName = "C:\Program Files\Silver Bullet Technology\Ranger\Ranger Remote\startupRangerRemote.bat"
-                        procstartup.StartInfo = proc
+                        procstartup.StartInfo.FileName = "C:\Program Files\Silver Bullet Technology\Ranger\Ranger Remote\startupRangerRemote.bat"
                         procstartup.StartInfo.Verb = "runas"
                         procstartup.Start()
                         procstartup.WaitForExit()
